@@ -193,6 +193,7 @@ open_ok:
     End Sub
 
     Private Sub Demo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        img_handle = PictureBox1.Handle
         Demo_from_init()
         button_status(False)
         button_status_sz(Button_open_device, True)
@@ -389,7 +390,7 @@ open_ok:
     ''' </summary>
     Private Sub ComboBox_language_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox_language.SelectedIndexChanged
         language_name(ComboBox_language.SelectedIndex)
-        language = 1
+        language = ComboBox_language.SelectedIndex
     End Sub
 
     ''' <summary>

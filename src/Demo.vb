@@ -400,10 +400,11 @@ open_ok:
     Private Sub Button_close_device_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_close_device.Click
         Label_msg_info.Text = "info"
         lxflag = False
-        thread1.Abort()
-        thread2.Abort()
+        ' Only a started worker is aborted: Start on a thread aborted before it ran does nothing.
+        If thread1.IsAlive Then thread1.Abort()
+        If thread2.IsAlive Then thread2.Abort()
         thread3.Abort()
-        thread4.Abort()
+        If thread4.IsAlive Then thread4.Abort()
         thread_main.Abort()
         ' button_status reads and then clears imghaveflag, so this value affects only the call
         ' just below.
@@ -419,10 +420,11 @@ open_ok:
     Private Sub Button_cancel_control_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_cancel_control.Click
         Label_msg_info.Text = "info"
         lxflag = False
-        thread1.Abort()
-        thread2.Abort()
+        ' Only a started worker is aborted: Start on a thread aborted before it ran does nothing.
+        If thread1.IsAlive Then thread1.Abort()
+        If thread2.IsAlive Then thread2.Abort()
         thread3.Abort()
-        thread4.Abort()
+        If thread4.IsAlive Then thread4.Abort()
         thread_main.Abort()
         imghaveflag = False
         button_status(True)

@@ -1,12 +1,5 @@
 ''' <summary>Open, hardware information, template list, close and cancel.</summary>
 Public Class DeviceTests
-    ''' <summary>Stores a touch of finger in a slot through the SDK calls, as a test's setup.</summary>
-    Shared Sub Store(slot As Integer, finger As Integer)
-        Assert.Equal(0, ZAZDownImage(hHandle(0), -1, Ridges(finger, 0, 0), 73728))
-        Assert.Equal(0, ZAZGenChar(hHandle(0), -1, 1))
-        Assert.Equal(0, ZAZStoreChar(hHandle(0), -1, 1, slot))
-    End Sub
-
     <Fact>
     Public Sub Open_on_usb_reports_link_sensor_and_hardware()
         Dim f = Opened("usb")
@@ -41,11 +34,7 @@ Public Class DeviceTests
 
     <Fact>
     Public Sub Template_list_has_a_row_per_used_slot_on_both_index_pages()
-        Opened("usb")
-        ZAZEmpty(hHandle(0), -1)
-        Store(3, 1)
-        Store(260, 2)
-        Opened("usb")
+        WithTemplates(3, 1, 260, 2)
         Assert.Equal({"3", "260"}, Listed())
     End Sub
 

@@ -25,6 +25,14 @@ Module Harness
             ui.Start()
             ready.WaitOne()
             WaitWorker("thread_main")
+        Else
+            ' Whatever an earlier test left running or open ends as a user would end it.
+            Ui(Sub()
+                   For Each dialog In Application.OpenForms.Cast(Of Form)().Where(Function(d) d IsNot form).ToList()
+                       dialog.Close()
+                   Next
+               End Sub)
+            Click("Button_cancel_control_Click")
         End If
         For Each folder In {Sensor, Work}
             If Directory.Exists(folder) Then Directory.Delete(folder, True)
@@ -50,9 +58,13 @@ Module Harness
         form.Invoke(a)
     End Sub
 
+    ''' <summary>A handler, run after the message label is cleared, so that a wait sees only what it shows.</summary>
     Private Function Handler(name As String) As Action
         Dim m = GetType(Demo).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        Return Sub() m.Invoke(form, {form, EventArgs.Empty})
+        Return Sub()
+                   form.Label_msg_info.Text = ""
+                   m.Invoke(form, {form, EventArgs.Empty})
+               End Sub
     End Function
     ''' <summary>Runs a handler as a click does, and returns when it returns.</summary>
     Sub Click(name As String)
@@ -113,13 +125,42 @@ Module Harness
                                  ClickOn(dialog, If(dialog.Text.StartsWith("Save"), "Save", "Open"))
                              End Sub)
     End Sub
-    ''' <summary>Answers the address dialog (Form_fingeradd or useradd) with an address.</summary>
-    Sub AnswerAddress(address As Integer, Optional typeName As String = "Form_fingeradd")
+    ''' <summary>Answers the address dialog (Form_fingeradd or useradd); returns the address it offered.</summary>
+    Function AnswerAddress(address As Integer, Optional typeName As String = "Form_fingeradd") As String
+        Dim offered As String = Nothing
         Answer(typeName, Sub(dialog)
-                             CType(dialog, Form_fingeradd).TextBox_addr.Text = CStr(address)
-                             CType(dialog, Form_fingeradd).Button_ok.PerformClick()
+                             Dim d = CType(dialog, Form_fingeradd)
+                             offered = d.TextBox_addr.Text
+                             d.TextBox_addr.Text = CStr(address)
+                             d.Button_ok.PerformClick()
                          End Sub)
+        Return offered
+    End Function
+
+    ''' <summary>Stores a touch of a finger in a slot through the SDK calls, as a test's setup.</summary>
+    Sub Store(slot As Integer, finger As Integer)
+        Assert.Equal(0, ZAZDownImage(hHandle(0), -1, Ridges(finger, 0, 0), 73728))
+        Assert.Equal(0, ZAZGenChar(hHandle(0), -1, 1))
+        Assert.Equal(0, ZAZStoreChar(hHandle(0), -1, 1, slot))
     End Sub
+    ''' <summary>Whether the template in a slot matches another touch of the finger.</summary>
+    Function Holds(slot As Integer, finger As Integer) As Boolean
+        Dim score As Integer
+        If ZAZLoadChar(hHandle(0), -1, 2, slot) <> 0 Then Return False
+        ZAZDownImage(hHandle(0), -1, Ridges(finger, 1, 2), 73728)
+        ZAZGenChar(hHandle(0), -1, 1)
+        ZAZMatch(hHandle(0), -1, score)
+        Return score > 50
+    End Function
+    ''' <summary>Opens the device with an empty library and then stores a finger in each slot given.</summary>
+    Function WithTemplates(ParamArray slotFinger() As Integer) As Demo
+        Opened("usb")
+        ZAZEmpty(hHandle(0), -1)
+        For i = 0 To slotFinger.Length - 1 Step 2
+            Store(slotFinger(i), slotFinger(i + 1))
+        Next
+        Return Opened("usb")
+    End Function
 
     ''' <summary>
     ''' A touch of a finger: concentric ridges around the finger's own centre, period and

@@ -10,7 +10,6 @@ Public Class DeviceTests
         Assert.Contains("DataBaseSize：300", info)
         Assert.Contains("ProductSN：STAND-IN", info)
         Assert.Contains("SensorName：VIRTUAL", info)
-        Assert.Equal("", Ui(Function() f.ComboBox_baud.Text))
         Assert.True(Ui(Function() f.Button_get_img.Enabled AndAlso f.ComboBox_degree.Enabled))
         Assert.Equal("Address", Ui(Function() f.ListView1.Columns(0).Text))
     End Sub

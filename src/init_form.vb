@@ -10,7 +10,7 @@ Module init_form
     ' True while a continuous capture, enrolment or search runs.
     Public lxflag As Boolean
     ' Link found by the probe: 0 and 2 USB modes, 1 serial, &HFF none.
-    Public bcomusb_flag As Integer = &HFF
+    Public bcomusb_flag As Integer
     Public com_num As Integer
     Public finger_type As String
     Public DataBaseSize As Integer

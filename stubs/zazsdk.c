@@ -641,38 +641,33 @@ int ZAZSetledsound(int hHandle, int nAddr, int nCode1, int nCode2, int nCode3, i
 
 /* ---- Settings, notepad, random data, lamps and buzzer ---- */
 
+static int set_setting(int hHandle, int value, int lowest, int highest, int *setting)
+{
+    if (!linked(hHandle))
+        return ERR_COMM;
+    if (value < lowest || value > highest)
+        return ERR_PARAM;
+    *setting = value;
+    return ERR_OK;
+}
+
 /* The reply still goes out at the old rate; after it the module answers only at the new code. */
 int ZAZSetBaud(int hHandle, int nAddr, int nBaudNum)
 {
     (void)nAddr;
-    if (!linked(hHandle))
-        return ERR_COMM;
-    if (nBaudNum < 1 || nBaudNum > 12)
-        return ERR_PARAM;
-    module_baud = nBaudNum;
-    return ERR_OK;
+    return set_setting(hHandle, nBaudNum, 1, 12, &module_baud);
 }
 
 int ZAZSetPacketSize(int hHandle, int nAddr, int nSize)
 {
     (void)nAddr;
-    if (!linked(hHandle))
-        return ERR_COMM;
-    if (nSize < 0 || nSize > 3)
-        return ERR_PARAM;
-    packet_exp = nSize;
-    return ERR_OK;
+    return set_setting(hHandle, nSize, 0, 3, &packet_exp);
 }
 
 int ZAZSetSecurLevel(int hHandle, int nAddr, int nLevel)
 {
     (void)nAddr;
-    if (!linked(hHandle))
-        return ERR_COMM;
-    if (nLevel < 1 || nLevel > 5)
-        return ERR_PARAM;
-    secur_level = nLevel;
-    return ERR_OK;
+    return set_setting(hHandle, nLevel, 1, 5, &secur_level);
 }
 
 int ZAZReadNotepad(int hHandle, int nAddr, int nPage, unsigned char *pContent)

@@ -460,7 +460,7 @@ open_ok:
 
     ''' <summary>
     ''' Runs on the UI thread. It asks before reusing an occupied address. Cancel re-enables the
-    ''' buttons, clears form_fingeradd_cover and aborts the enrolment thread.
+    ''' buttons, clears form_fingeradd_cover and aborts the enrolment thread if it is running.
     ''' </summary>
     Private Sub listview_compare(ByVal Target As ListView, ByVal Text As String)
         form_fingeradd_cover = True
@@ -475,7 +475,7 @@ open_ok:
                 Else
                     button_status(True)
                     form_fingeradd_cover = False
-                    thread2.Abort()
+                    If thread2.IsAlive Then thread2.Abort()
                 End If
             End If
         Next i

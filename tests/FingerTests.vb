@@ -145,6 +145,26 @@ Public Class FingerTests
     End Sub
 
     <Fact>
+    Public Sub Cancelled_overwrite_of_a_downloaded_template_leaves_enrolment_working()
+        Dim f = WithTemplates(0, 1)
+        Dim file = Path.Combine(Work, "FGChar.dat")
+        Assert.Equal(0, ZAZLoadChar(hHandle(0), -1, 1, 0))
+        Assert.Equal(0, ZAZUpChar2File(hHandle(0), -1, 1, file))
+        ' As in a session where no enrolment has run yet.
+        GetType(Demo).GetField("thread2", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, New Thread(AddressOf f.enroll_finger))
+        Press("Button_module_read_Click")
+        ChooseFile(file)
+        AnswerAddress(0, "useradd")
+        AnswerBox("Cancel")
+        Touch(2) : Touch(2, 1, 3)
+        Press("Button_add_finger_Click")
+        AnswerAddress(4)
+        Assert.Equal("Success to enroll!!", WaitLabel("enroll"))
+        Assert.Equal({"0", "4"}, Listed())
+        Assert.True(Holds(4, 2))
+    End Sub
+
+    <Fact>
     Public Sub Import_stores_a_template_per_bmp_from_the_first_free_slot()
         WithTemplates(0, 3)
         Dim a = Path.Combine(Work, "a.bmp"), b = Path.Combine(Work, "b.bmp")

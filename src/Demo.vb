@@ -33,7 +33,7 @@ Public Class Demo
             button_status(True)
         End Try
 
-        bcomusb_flag = 0
+        bcomusb_flag = &HFF
 
         Try
             status = ZAZOpenDeviceEx(hHandle, 0, 0, 0, 2, 0)
@@ -68,9 +68,9 @@ Public Class Demo
         Dim com As Integer
         strPorts = SerialPort.GetPortNames()
         For i = 0 To strPorts.Length - 1
-            ' Ports are walked from the end of the array back. Only the last character of the name
-            ' becomes the port number, e.g. "COM3" gives 3.
-            com = Microsoft.VisualBasic.Right(strPorts(strPorts.Length - 1 - i), 1)
+            ' Ports are walked from the end of the array back. The digits that end the name become
+            ' the port number, e.g. "COM12" gives 12.
+            com = Val(System.Text.RegularExpressions.Regex.Match(strPorts(strPorts.Length - 1 - i), "\d+$").Value)
             com_num = com
             ' The fourth argument is a baud code times 9600, as in
             ' ComboBox_baud_SelectedIndexChanged: 6=57600, 1=9600, 4=38400, 2=19200, 12=115200.
@@ -1569,6 +1569,11 @@ get_random_err:
             ' The file is loaded into feature buffer 2. The choice of address and the overwrite
             ' prompt come afterwards.
             status = ZAZDownCharFromFile(hHandle(0), -1, 2, strDatPath)
+            If status <> 0 Then
+                ss = ZAZErr2Str(status)
+                Label_msg_sz(ss)
+                Exit Sub
+            End If
             listview_findmin_diaoyong(ListView1, CStr(0))
             form_fingeradd_flag = False
             useradd.ShowDialog()
@@ -1688,8 +1693,8 @@ get_random_err:
     End Sub
 
     ''' <summary>
-    ''' Imports each chosen BMP as a new template. Addresses start at the first free slot and go up
-    ''' by one per file.
+    ''' Imports each chosen BMP as a new template, each at the first free slot of the list, which is
+    ''' read again after every file.
     ''' </summary>
     Public Sub upload_finger()
         Dim status As Integer = 2
@@ -1775,11 +1780,12 @@ get_random_err:
             End If
 
             Label_msg_sz(ss)
-            form_fingeradd_addr += 1
-            button_status(True)
+            Showlistview()
+            listview_findmin_diaoyong(ListView1, CStr(0))
             Thread.Sleep(100)
         Next
 
+        button_status(True)
         Showlistview()
         thread5.Abort()
     End Sub

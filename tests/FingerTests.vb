@@ -142,6 +142,11 @@ Public Class FingerTests
         Assert.Equal("Finger  template  download to success", WaitLabel("download"))
         Assert.Equal({"6", "11"}, Listed())
         Assert.True(Holds(11, 1))
+        IO.File.WriteAllText(file, "not a template")
+        Press("Button_module_read_Click")
+        ChooseFile(file)
+        Assert.Equal("File missing or not in the right format", WaitLabel("File"))
+        Assert.Equal({"6", "11"}, Listed())
     End Sub
 
     <Fact>
@@ -166,13 +171,14 @@ Public Class FingerTests
 
     <Fact>
     Public Sub Import_stores_a_template_per_bmp_from_the_first_free_slot()
-        WithTemplates(0, 3)
+        WithTemplates(0, 3, 2, 4)
         Dim a = Path.Combine(Work, "a.bmp"), b = Path.Combine(Work, "b.bmp")
         SaveBmp(Ridges(1, 0, 0), a)
         SaveBmp(Ridges(2, 0, 0), b)
         Press("Button_upload_finger_data_Click")
         ChooseFile("""" & a & """ """ & b & """")
-        Assert.True(WaitFor(Function() Listed().SequenceEqual({"0", "1", "2"})))
-        Assert.True(Holds(1, 1) AndAlso Holds(2, 2))
+        Assert.True(WaitFor(Function() Listed().SequenceEqual({"0", "1", "2", "3"})))
+        WaitWorker("thread5")
+        Assert.True(Holds(1, 1) AndAlso Holds(2, 4) AndAlso Holds(3, 2))
     End Sub
 End Class

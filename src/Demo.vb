@@ -879,7 +879,9 @@ get_img_lx:
                 Label_msg_sz(ss)
                 Exit Sub
             End If
-            ' Image.FromFile keeps the file open while the picture box shows the image.
+            ' Image.FromFile keeps the file open while the picture box shows the image. The image it
+            ' replaces is disposed, which closes that file.
+            If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
             PictureBox1.Image = Image.FromFile(filename)
             If language = 0 Then
 
@@ -1374,7 +1376,7 @@ search_lx:
             status = ZAZUpImage(hHandle(0), -1, pBuffer, NSize)
 
             If status <> 0 Then
-                Exit Sub
+                GoTo search_err
             End If
             If language = 0 Then
                 ss = "图像录入成功！" & vbCrLf & "正在上传...!"
@@ -1476,6 +1478,7 @@ search_err:
             status = ZAZEmpty(hHandle(0), -1)
             If status <> 0 Then
                 s1 = ZAZErr2Str(status)
+                Label_msg_sz(s1)
                 Exit Sub
             End If
             If language = 0 Then
@@ -1853,6 +1856,11 @@ get_random_err:
             ' reopened at the new code.
             ZAZCloseDeviceEx(hHandle(0))
             status = ZAZOpenDeviceEx(hHandle, 1, com_num, SBaud / 9600, 2, 0)
+            If status <> 0 Then
+                Label_msg_sz(ZAZErr2Str(status))
+                button_status(True)
+                Exit Sub
+            End If
 
             If language = 0 Then
                 Label_msg_info.Text = "波特率设置成功！" & vbCrLf & "当前波特率:" & SSBaud & ")"

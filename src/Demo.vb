@@ -132,21 +132,21 @@ Public Class Demo
 open_ok:
         If bcomusb_flag = 0 Then
             If language = 0 Then
-                ss_device = "打开有驱USB通信成功!" & CChar(ChrW(&H221A)) & Chr(13) & Chr(10) & "传感器类型:" & finger_type
+                ss_device = "打开有驱USB通信成功!" & ChrW(&H221A) & vbCrLf & "传感器类型:" & finger_type
             Else
-                ss_device = "Open device DEVICE_USB Success!" & CChar(ChrW(&H221A)) & Chr(13) & Chr(10) & "Sensor Type:" & finger_type
+                ss_device = "Open device DEVICE_USB Success!" & ChrW(&H221A) & vbCrLf & "Sensor Type:" & finger_type
             End If
         ElseIf bcomusb_flag = 2 Then
             If language = 0 Then
-                ss_device = "打开无驱USB通信成功!" & CChar(ChrW(&H221A)) & Chr(13) & Chr(10) & "传感器类型:" & finger_type
+                ss_device = "打开无驱USB通信成功!" & ChrW(&H221A) & vbCrLf & "传感器类型:" & finger_type
             Else
-                ss_device = "Open device DEVICE_USB Success!" & CChar(ChrW(&H221A)) & Chr(13) & Chr(10) & "Sensor Type:" & finger_type
+                ss_device = "Open device DEVICE_USB Success!" & ChrW(&H221A) & vbCrLf & "Sensor Type:" & finger_type
             End If
         ElseIf bcomusb_flag = 1 Then
             If language = 0 Then
-                ss_device = "打开以串口通信成功!" & CChar(ChrW(&H221A)) & Chr(13) & Chr(10) & "传感器类型:" & finger_type
+                ss_device = "打开以串口通信成功!" & ChrW(&H221A) & vbCrLf & "传感器类型:" & finger_type
             Else
-                ss_device = "Open device Usart Success!" & CChar(ChrW(&H221A)) & Chr(13) & Chr(10) & "Sensor Type:" & finger_type
+                ss_device = "Open device Usart Success!" & ChrW(&H221A) & vbCrLf & "Sensor Type:" & finger_type
             End If
         Else
             If language = 0 Then
@@ -253,26 +253,26 @@ open_ok:
             Label_msg_sz(ss1)
         Else
             ' Database size is bytes 4 and 5, high byte first. For example 0x01,0x2C gives 300.
-            DataBaseSize = (pBuffer(4) * 256 + pBuffer(5)) & Chr(13) & Chr(10)
-            chDefault1 = handiofo_temp1 & DataBaseSize & Chr(13) & Chr(10)
-            chDefault1 += handiofo_temp2 & (pBuffer(6) * 256 + pBuffer(7)) & Chr(13) & Chr(10)
+            DataBaseSize = pBuffer(4) * 256 + pBuffer(5)
+            chDefault1 = handiofo_temp1 & DataBaseSize & vbCrLf
+            chDefault1 += handiofo_temp2 & (pBuffer(6) * 256 + pBuffer(7)) & vbCrLf
             ' Each address byte is printed by Hex without zero padding. So 0x05 appears as "5" and
             ' the four bytes run together.
-            chDefault1 += handiofo_temp3 & Hex(pBuffer(8)) & Hex(pBuffer(9)) & Hex(pBuffer(10)) & Hex(pBuffer(11)) & Chr(13) & Chr(10)
+            chDefault1 += handiofo_temp3 & Hex(pBuffer(8)) & Hex(pBuffer(9)) & Hex(pBuffer(10)) & Hex(pBuffer(11)) & vbCrLf
 
             Dim temp_order As Integer = pBuffer(12) * 256 + pBuffer(13)
             ' The packet size field is an exponent: size = 32 * 2^n, so 0=32, 1=64, 2=128, 3=256.
             ' That n equals the index of the ComboBox_data item, which is what ZAZSetPacketSize
             ' receives.
-            chDefault1 += "数据包大小：" & (2 ^ temp_order * 32).ToString & Chr(13) & Chr(10)
+            chDefault1 += "数据包大小：" & (2 ^ temp_order * 32).ToString & vbCrLf
 
             Dim temp_baud As Integer = pBuffer(14) * 256 + pBuffer(15)
             ' The baud field is a multiplier of 9600, e.g. 6 gives 57600 and 12 gives 115200.
-            chDefault1 += "波特率：" & (temp_baud * 9600).ToString() & Chr(13) & Chr(10)
+            chDefault1 += "波特率：" & (temp_baud * 9600).ToString() & vbCrLf
 
-            chDefault1 += handiofo_temp4 & Chr(Int(pBuffer(28))) & Chr(Int(pBuffer(29))) & Chr(Int(pBuffer(30))) & Chr(Int(pBuffer(31))) & Chr(Int(pBuffer(32))) & Chr(Int(pBuffer(33))) & Chr(Int(pBuffer(34))) & Chr(Int(pBuffer(35))) & Chr(13) & Chr(10)
-            chDefault1 += handiofo_temp5 & Chr(Int(pBuffer(36))) & Chr(Int(pBuffer(37))) & Chr(Int(pBuffer(38))) & Chr(Int(pBuffer(39))) & Chr(Int(pBuffer(40))) & Chr(Int(pBuffer(41))) & Chr(Int(pBuffer(42))) & Chr(Int(pBuffer(43))) & Chr(13) & Chr(10)
-            chDefault1 += handiofo_temp6 & Chr(Int(pBuffer(44))) & Chr(Int(pBuffer(45))) & Chr(Int(pBuffer(46))) & Chr(Int(pBuffer(47))) & Chr(Int(pBuffer(48))) & Chr(Int(pBuffer(49))) & Chr(Int(pBuffer(50)))
+            chDefault1 += handiofo_temp4 & Chr(pBuffer(28)) & Chr(pBuffer(29)) & Chr(pBuffer(30)) & Chr(pBuffer(31)) & Chr(pBuffer(32)) & Chr(pBuffer(33)) & Chr(pBuffer(34)) & Chr(pBuffer(35)) & vbCrLf
+            chDefault1 += handiofo_temp5 & Chr(pBuffer(36)) & Chr(pBuffer(37)) & Chr(pBuffer(38)) & Chr(pBuffer(39)) & Chr(pBuffer(40)) & Chr(pBuffer(41)) & Chr(pBuffer(42)) & Chr(pBuffer(43)) & vbCrLf
+            chDefault1 += handiofo_temp6 & Chr(pBuffer(44)) & Chr(pBuffer(45)) & Chr(pBuffer(46)) & Chr(pBuffer(47)) & Chr(pBuffer(48)) & Chr(pBuffer(49)) & Chr(pBuffer(50))
             label_msg_send(Label_handle_msg, chDefault1)
 
             ' Built to match the ComboBox_data item text, e.g. exponent 2 gives "128Bytes".
@@ -289,13 +289,13 @@ open_ok:
             ' Baud and packet size are offered only on a serial link. For USB those two combos are
             ' blanked and only the security level is shown.
             If bcomusb_flag = 1 Then
-                thread_com_baud.label_msg_send(ComboBox_baud, CStr(chDefault3), True)
-                thread_com_baud.label_msg_send(ComboBox_data, CStr(chDefault2), True)
-                thread_com_baud.label_msg_send(ComboBox_degree, CStr(ss2), True)
+                thread_com_baud.label_msg_send(ComboBox_baud, chDefault3, True)
+                thread_com_baud.label_msg_send(ComboBox_data, chDefault2, True)
+                thread_com_baud.label_msg_send(ComboBox_degree, ss2, True)
             Else
                 thread_com_baud.label_msg_send(ComboBox_baud, "", True)
                 thread_com_baud.label_msg_send(ComboBox_data, "", True)
-                thread_com_baud.label_msg_send(ComboBox_degree, CStr(ss2), True)
+                thread_com_baud.label_msg_send(ComboBox_degree, ss2, True)
             End If
         End If
 
@@ -469,7 +469,7 @@ open_ok:
             If Val(Target.Items(i).Text) = Val(Text) Then
                 Dim s11 As MsgBoxResult
 
-                s11 = MsgBox(Text & "  该地址已经存有用户，是否覆盖!", CType(MsgBoxStyle.OkCancel + MsgBoxStyle.Exclamation, MsgBoxStyle), Nothing)
+                s11 = MsgBox(Text & "  该地址已经存有用户，是否覆盖!", MsgBoxStyle.OkCancel + MsgBoxStyle.Exclamation, Nothing)
 
                 If s11 = MsgBoxResult.Ok Then
                 Else
@@ -485,21 +485,19 @@ open_ok:
     ''' Finds the first free slot, assuming items are in ascending order as Showlistview adds them.
     ''' For items 0,1,2,5 the item at index 3 holds 5, so j=3 differs and 3 is chosen. With no gap
     ''' (0,1,2) the loop ends and the count, 3, is used. An empty list gives 0. The result goes out
-    ''' only through form_fingeradd_addr; Text is just scratch.
+    ''' only through form_fingeradd_addr; Text is not used.
     ''' </summary>
     Private Sub listview_findmin(ByVal Target As ListView, ByVal Text As String)
         Dim i As Integer
         For i = 0 To Target.Items.Count - 1
             For j As Integer = i To Val(Target.Items(i).Text)
                 If j <> Val(Target.Items(i).Text) Then
-                    Text = CStr(j)
-                    form_fingeradd_addr = CInt(Text)
+                    form_fingeradd_addr = j
                     Exit Sub
                 End If
             Next j
         Next i
-        Text = CStr(i)
-        form_fingeradd_addr = CInt(Text)
+        form_fingeradd_addr = i
     End Sub
     Private Sub listview_add(ByVal Target As ListView, ByVal Text As String)
         Dim liview As New ListViewItem(Text)
@@ -604,9 +602,9 @@ get_img_lx:
             ' Elapsed time uses only the millisecond field (0-999). A negative difference is
             ' wrapped by adding 1000: start 950, end 120 gives -830+1000 = 170. Calls longer than
             ' a second are under-reported.
-            lngTime = Val(Date.Now.Millisecond)
+            lngTime = Date.Now.Millisecond
             err = ZAZGetImage(hHandle(0), -1)
-            lngTime = Val(Date.Now.Millisecond) - lngTime
+            lngTime = Date.Now.Millisecond - lngTime
 
             If (lngTime < 0) Then
                 lngTime += 1000
@@ -806,7 +804,7 @@ get_img_lx:
 
     Private Sub Button_save_img_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_save_img.Click
         Dim status As Integer = 2
-        Dim filename() As Char
+        Dim filename As String
         Dim ss As String
 
         button_status(False)
@@ -816,7 +814,6 @@ get_img_lx:
         bmpdlg1.Filter = "bitmap file(*.bmp)|*.bmp|All files(*.*)|*.*"
         bmpdlg1.InitialDirectory = Application.StartupPath
         If (bmpdlg1.ShowDialog() = DialogResult.OK) Then
-            Dim fn1 As String = ""
             filename = bmpdlg1.FileName
             ' Saves the last captured image (Imgarray), not whatever the picture box shows.
             status = ZAZImgData2BMP(Imgarray, filename)
@@ -853,7 +850,7 @@ get_img_lx:
 
     Private Sub Button_down_img_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_down_img.Click
         Dim status As Integer = 2
-        Dim filename() As Char
+        Dim filename As String
         Dim pBuffer(73727) As Byte
         Dim ss As String
         Dim Nsize As Integer
@@ -911,7 +908,7 @@ get_img_lx:
     ''' Picks the first free slot before the dialog opens, so form_fingeradd_addr already holds it.
     ''' </summary>
     Private Sub Button_add_finger_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_add_finger.Click
-        listview_findmin_diaoyong(ListView1, CStr(0))
+        listview_findmin_diaoyong(ListView1, "0")
 
         Form_fingeradd.ShowDialog()
         If form_fingeradd_flag = False Then
@@ -934,7 +931,7 @@ get_img_lx:
     End Sub
 
     Private Sub Button_lxadd_finger_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_lxadd_finger.Click
-        listview_findmin_diaoyong(ListView1, CStr(0))
+        listview_findmin_diaoyong(ListView1, "0")
         Form_fingeradd.ShowDialog()
         If form_fingeradd_flag = False Then
             Exit Sub
@@ -1192,9 +1189,9 @@ compare_lx:
         Label_msg_sz(ss)
 
         While status = 2
-            lngTime = Val(Date.Now.Millisecond)
+            lngTime = Date.Now.Millisecond
             status = ZAZGetImage(hHandle(0), -1)
-            lngTime = Val(Date.Now.Millisecond) - lngTime
+            lngTime = Date.Now.Millisecond - lngTime
 
             If (lngTime < 0) Then
                 lngTime += 1000
@@ -1233,9 +1230,9 @@ compare_lx:
             GoTo compare_err
         End If
 
-        lngTime = Val(Date.Now.Millisecond)
+        lngTime = Date.Now.Millisecond
         status = ZAZMatch(hHandle(0), -1, NMuchScore)
-        lngTime = Val(Date.Now.Millisecond) - lngTime
+        lngTime = Date.Now.Millisecond - lngTime
 
         If (lngTime < 0) Then
             lngTime += 1000
@@ -1246,18 +1243,18 @@ compare_lx:
             ' is reported as a deny.
             If NMuchScore > 50 Then
                 If language = 0 Then
-                    ss = ("比对通过! FingerID=" & form_list_select & Chr(13) & Chr(10) & "用时: " & lngTime & "毫秒" & Chr(13) & Chr(10) & "得分:" & NMuchScore) & ""
+                    ss = "比对通过! FingerID=" & form_list_select & vbCrLf & "用时: " & lngTime & "毫秒" & vbCrLf & "得分:" & NMuchScore
                 Else
-                    ss = ("Pass! FingerID=" & form_list_select & Chr(13) & Chr(10) & "Time used:" & lngTime & "ms" & Chr(13) & Chr(10) & "Score:" & NMuchScore) & ""
+                    ss = "Pass! FingerID=" & form_list_select & vbCrLf & "Time used:" & lngTime & "ms" & vbCrLf & "Score:" & NMuchScore
                 End If
                 Label_msg_sz(ss)
                 GoTo Match_OK
             End If
         End If
         If language = 0 Then
-            ss = ("比对失败! FingerID=" & form_list_select & Chr(13) & Chr(10) & "用时: " & lngTime & "毫秒" & Chr(13) & Chr(10) & "得分:" & NMuchScore) & ""
+            ss = "比对失败! FingerID=" & form_list_select & vbCrLf & "用时: " & lngTime & "毫秒" & vbCrLf & "得分:" & NMuchScore
         Else
-            ss = ("Deny! FingerID=" & form_list_select & Chr(13) & Chr(10) & "Time used:" & lngTime & "ms" & Chr(13) & Chr(10) & "Score:" & NMuchScore) & ""
+            ss = "Deny! FingerID=" & form_list_select & vbCrLf & "Time used:" & lngTime & "ms" & vbCrLf & "Score:" & NMuchScore
         End If
         Label_msg_sz(ss)
 Match_OK:
@@ -1304,9 +1301,9 @@ compare_err:
             End If
             If language = 0 Then
 
-                s1 = "FingerID=" & form_list_select & Chr(13) & Chr(10) & "删除成功！"
+                s1 = "FingerID=" & form_list_select & vbCrLf & "删除成功！"
             Else
-                s1 = "FingerID=" & form_list_select & Chr(13) & Chr(10) & "Delete  success!"
+                s1 = "FingerID=" & form_list_select & vbCrLf & "Delete  success!"
             End If
             Label_msg_sz(s1)
             Showlistview()
@@ -1407,10 +1404,10 @@ search_lx:
         End If
         Label_msg_sz(ss)
         Thread.Sleep(10)
-        lngTime = Val(Date.Now.Millisecond)
+        lngTime = Date.Now.Millisecond
         ' Searches buffer 1 over slots from 0 for DataBaseSize entries. MSize receives the score.
         status = ZAZHighSpeedSearch(hHandle(0), -1, 1, 0, DataBaseSize, FingerID, MSize)
-        lngTime = Val(Date.Now.Millisecond) - lngTime
+        lngTime = Date.Now.Millisecond - lngTime
 
         If (lngTime < 0) Then
             lngTime += 1000
@@ -1418,17 +1415,17 @@ search_lx:
 
         If status = 0 Then
             If language = 0 Then
-                ss = ("找到相同手指！" & CChar(ChrW(&H221A)) & "FingerID=" & FingerID & Chr(13) & Chr(10) & "用时: " & lngTime & "毫秒" & Chr(13) & Chr(10) & "得分:" & MSize) & ""
+                ss = "找到相同手指！" & ChrW(&H221A) & "FingerID=" & FingerID & vbCrLf & "用时: " & lngTime & "毫秒" & vbCrLf & "得分:" & MSize
             Else
-                ss = ("Find same finger！" & CChar(ChrW(&H221A)) & "FingerID=" & FingerID & Chr(13) & Chr(10) & "Time used:" & lngTime & "ms" & Chr(13) & Chr(10) & "Score:" & MSize) & ""
+                ss = "Find same finger！" & ChrW(&H221A) & "FingerID=" & FingerID & vbCrLf & "Time used:" & lngTime & "ms" & vbCrLf & "Score:" & MSize
             End If
             Label_msg_sz(ss)
             status = ZAZSetledsound(hHandle(0), -1, &H0, &HFE, &HFE, &H80, &H8)
         Else
             If language = 0 Then
-                ss = "没有找到相同的手指！" & Chr(13) & Chr(10) & "用时: " & lngTime & "毫秒"
+                ss = "没有找到相同的手指！" & vbCrLf & "用时: " & lngTime & "毫秒"
             Else
-                ss = "Not find same finger！" & Chr(13) & Chr(10) & "Time used:" & lngTime & "ms"
+                ss = "Not find same finger！" & vbCrLf & "Time used:" & lngTime & "ms"
             End If
             Label_msg_sz(ss)
             status = ZAZSetledsound(hHandle(0), -1, &HAA, &H0, &HAA, &H80, &H8)
@@ -1469,7 +1466,7 @@ search_err:
             End If
 
             ' Erases every stored template. Only the OK button continues.
-            Dim s2 As MsgBoxResult = MsgBox(s1, CType(MsgBoxStyle.OkCancel + MsgBoxStyle.Exclamation, MsgBoxStyle), Nothing)
+            Dim s2 As MsgBoxResult = MsgBox(s1, MsgBoxStyle.OkCancel + MsgBoxStyle.Exclamation, Nothing)
             If s2 = MsgBoxResult.Ok Then
 
             Else
@@ -1551,7 +1548,7 @@ get_random_err:
 
     Private Sub Button_module_read_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_module_down.Click
         Dim status As Integer = 2
-        Dim strDatPath() As Char
+        Dim strDatPath As String
         Dim ss As String
         lxflag = False
 
@@ -1577,7 +1574,7 @@ get_random_err:
                 Label_msg_sz(ss)
                 Exit Sub
             End If
-            listview_findmin_diaoyong(ListView1, CStr(0))
+            listview_findmin_diaoyong(ListView1, "0")
             form_fingeradd_flag = False
             useradd.ShowDialog()
             If form_fingeradd_flag = False Then
@@ -1610,7 +1607,7 @@ get_random_err:
 
     Private Sub Button_upload_module_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_upload_module.Click
         Dim status As Integer = 2
-        Dim strDatPath() As Char
+        Dim strDatPath As String
         Dim ss As String
 
         lxflag = False
@@ -1702,17 +1699,15 @@ get_random_err:
     Public Sub upload_finger()
         Dim status As Integer = 2
         Dim ss As String
-        Dim bmpfile(512) As Byte
         Dim Nsize As Integer
         Dim pBuffer(73727) As Byte
         lxflag = False
 
-        listview_findmin_diaoyong(ListView1, CStr(0))
+        listview_findmin_diaoyong(ListView1, "0")
 
         button_status(False)
         For index As Integer = 0 To form_file.Length - 1
-            ' Converts the path string to the Char array the SDK call takes.
-            status = ZAZGetImgDataFromBMP(hHandle(0), CType(form_file(index), Char()), pBuffer, Nsize)
+            status = ZAZGetImgDataFromBMP(hHandle(0), form_file(index), pBuffer, Nsize)
             If status <> 0 Then
                 ss = ZAZErr2Str(status)
                 Label_msg_sz(ss)
@@ -1784,7 +1779,7 @@ get_random_err:
 
             Label_msg_sz(ss)
             Showlistview()
-            listview_findmin_diaoyong(ListView1, CStr(0))
+            listview_findmin_diaoyong(ListView1, "0")
             Thread.Sleep(100)
         Next
 
@@ -1924,7 +1919,6 @@ get_random_err:
 
     Private Sub Button_down_finger_data_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_down_finger_data.Click
         Dim status As Integer = 2
-        Dim pBuffer(3) As Byte
         Dim ss As String
         Dim itemp As Integer
 

@@ -240,11 +240,11 @@ open_ok:
     Private Sub showhandinformation()
         Dim status As Integer = &HFF
         Dim pBuffer(512) As Byte
-        Dim chDefault1 As String
-        Dim chDefault2 As String
-        Dim chDefault3 As String
+        Dim info_text As String
+        Dim packet_text As String
+        Dim baud_text As String
         Dim ss1 As String = ""
-        Dim ss2 As String = ""
+        Dim level_text As String = ""
 
         label_msg_send(Label_handle_msg, "")
         status = ZAZReadInfPage(hHandle(0), -1, pBuffer)
@@ -254,48 +254,48 @@ open_ok:
         Else
             ' Database size is bytes 4 and 5, high byte first. For example 0x01,0x2C gives 300.
             DataBaseSize = pBuffer(4) * 256 + pBuffer(5)
-            chDefault1 = handiofo_temp1 & DataBaseSize & vbCrLf
-            chDefault1 += handiofo_temp2 & (pBuffer(6) * 256 + pBuffer(7)) & vbCrLf
+            info_text = handle_info_size & DataBaseSize & vbCrLf
+            info_text += handle_info_level & (pBuffer(6) * 256 + pBuffer(7)) & vbCrLf
             ' Each address byte is printed by Hex without zero padding. So 0x05 appears as "5" and
             ' the four bytes run together.
-            chDefault1 += handiofo_temp3 & Hex(pBuffer(8)) & Hex(pBuffer(9)) & Hex(pBuffer(10)) & Hex(pBuffer(11)) & vbCrLf
+            info_text += handle_info_address & Hex(pBuffer(8)) & Hex(pBuffer(9)) & Hex(pBuffer(10)) & Hex(pBuffer(11)) & vbCrLf
 
             Dim temp_order As Integer = pBuffer(12) * 256 + pBuffer(13)
             ' The packet size field is an exponent: size = 32 * 2^n, so 0=32, 1=64, 2=128, 3=256.
             ' That n equals the index of the ComboBox_data item, which is what ZAZSetPacketSize
             ' receives.
-            chDefault1 += "数据包大小：" & (2 ^ temp_order * 32).ToString & vbCrLf
+            info_text += "数据包大小：" & (2 ^ temp_order * 32).ToString & vbCrLf
 
             Dim temp_baud As Integer = pBuffer(14) * 256 + pBuffer(15)
             ' The baud field is a multiplier of 9600, e.g. 6 gives 57600 and 12 gives 115200.
-            chDefault1 += "波特率：" & (temp_baud * 9600).ToString() & vbCrLf
+            info_text += "波特率：" & (temp_baud * 9600).ToString() & vbCrLf
 
-            chDefault1 += handiofo_temp4 & Chr(pBuffer(28)) & Chr(pBuffer(29)) & Chr(pBuffer(30)) & Chr(pBuffer(31)) & Chr(pBuffer(32)) & Chr(pBuffer(33)) & Chr(pBuffer(34)) & Chr(pBuffer(35)) & vbCrLf
-            chDefault1 += handiofo_temp5 & Chr(pBuffer(36)) & Chr(pBuffer(37)) & Chr(pBuffer(38)) & Chr(pBuffer(39)) & Chr(pBuffer(40)) & Chr(pBuffer(41)) & Chr(pBuffer(42)) & Chr(pBuffer(43)) & vbCrLf
-            chDefault1 += handiofo_temp6 & Chr(pBuffer(44)) & Chr(pBuffer(45)) & Chr(pBuffer(46)) & Chr(pBuffer(47)) & Chr(pBuffer(48)) & Chr(pBuffer(49)) & Chr(pBuffer(50))
-            label_msg_send(Label_handle_msg, chDefault1)
+            info_text += handle_info_product & Chr(pBuffer(28)) & Chr(pBuffer(29)) & Chr(pBuffer(30)) & Chr(pBuffer(31)) & Chr(pBuffer(32)) & Chr(pBuffer(33)) & Chr(pBuffer(34)) & Chr(pBuffer(35)) & vbCrLf
+            info_text += handle_info_version & Chr(pBuffer(36)) & Chr(pBuffer(37)) & Chr(pBuffer(38)) & Chr(pBuffer(39)) & Chr(pBuffer(40)) & Chr(pBuffer(41)) & Chr(pBuffer(42)) & Chr(pBuffer(43)) & vbCrLf
+            info_text += handle_info_sensor & Chr(pBuffer(44)) & Chr(pBuffer(45)) & Chr(pBuffer(46)) & Chr(pBuffer(47)) & Chr(pBuffer(48)) & Chr(pBuffer(49)) & Chr(pBuffer(50))
+            label_msg_send(Label_handle_msg, info_text)
 
             ' Built to match the ComboBox_data item text, e.g. exponent 2 gives "128Bytes".
-            chDefault2 = CStr(2 ^ (pBuffer(12) * 256 + pBuffer(13)) * 32) & "Bytes"
-            chDefault3 = CStr((pBuffer(14) * 256 + pBuffer(15)) * 9600)
-            ss2 = CStr(pBuffer(6) * 256 + pBuffer(7))
-            Dim thread_com_baud As New thread_combox_my
-            level = Val(ss2)
+            packet_text = CStr(2 ^ (pBuffer(12) * 256 + pBuffer(13)) * 32) & "Bytes"
+            baud_text = CStr((pBuffer(14) * 256 + pBuffer(15)) * 9600)
+            level_text = CStr(pBuffer(6) * 256 + pBuffer(7))
+            Dim thread_combo As New thread_combox_my
+            level = Val(level_text)
             ' Stored before the combos are filled. If setting their text raises
             ' SelectedIndexChanged, the handlers find the same value and return without sending it
             ' back to the module.
-            SPackSize = chDefault2
-            SBaud = chDefault3
+            SPackSize = packet_text
+            SBaud = baud_text
             ' Baud and packet size are offered only on a serial link. For USB those two combos are
             ' blanked and only the security level is shown.
             If bcomusb_flag = 1 Then
-                thread_com_baud.label_msg_send(ComboBox_baud, chDefault3, True)
-                thread_com_baud.label_msg_send(ComboBox_data, chDefault2, True)
-                thread_com_baud.label_msg_send(ComboBox_degree, ss2, True)
+                thread_combo.combox_msg_send(ComboBox_baud, baud_text, True)
+                thread_combo.combox_msg_send(ComboBox_data, packet_text, True)
+                thread_combo.combox_msg_send(ComboBox_degree, level_text, True)
             Else
-                thread_com_baud.label_msg_send(ComboBox_baud, "", True)
-                thread_com_baud.label_msg_send(ComboBox_data, "", True)
-                thread_com_baud.label_msg_send(ComboBox_degree, ss2, True)
+                thread_combo.combox_msg_send(ComboBox_baud, "", True)
+                thread_combo.combox_msg_send(ComboBox_data, "", True)
+                thread_combo.combox_msg_send(ComboBox_degree, level_text, True)
             End If
         End If
 
@@ -311,9 +311,9 @@ open_ok:
         Dim pBuffer(31) As Byte
         Dim i As Integer
         Dim j As Byte
-        Dim thread_lv_clear As New thread_list_my
-        thread_lv_clear.listview_msg_send(ListView1, 0, 1)
-        thread_lv_clear.listview_msg_send(ListView1, 0, 2)
+        Dim thread_lv As New thread_list_my
+        thread_lv.listview_msg_send(ListView1, 0, 1)
+        thread_lv.listview_msg_send(ListView1, 0, 2)
 
         For i = 0 To 1
             Status = ZAZReadIndexTable(hHandle(0), -1, i, pBuffer)
@@ -333,7 +333,7 @@ open_ok:
                             ' Slot number is page*256 + byte*8 + bit. For example page 1, byte 2,
                             ' bit 3 gives 256+16+3 = 275. The loops run in ascending order, so the
                             ' list stays sorted, which listview_findmin relies on.
-                            thread_lv_clear.listview_msg_send(ListView1, i * 256 + j * 8 + kk, 3)
+                            thread_lv.listview_msg_send(ListView1, i * 256 + j * 8 + kk, 3)
                         End If
                         kk = kk + 1
                     End While
@@ -672,12 +672,12 @@ get_img_lx:
     End Sub
     Public Sub language_name(ByVal language As Integer)
         If language = 0 Then
-            handiofo_temp1 = "指纹库大小："
-            handiofo_temp2 = "安全等级："
-            handiofo_temp3 = "设备地址："
-            handiofo_temp4 = "产品型号："
-            handiofo_temp5 = "软件版本："
-            handiofo_temp6 = "传感器名称："
+            handle_info_size = "指纹库大小："
+            handle_info_level = "安全等级："
+            handle_info_address = "设备地址："
+            handle_info_product = "产品型号："
+            handle_info_version = "软件版本："
+            handle_info_sensor = "传感器名称："
             GroupBox_handle_info.Text = "硬件信息"
             GroupBox_device_open.Text = "打开设备"
             GroupBox_device_sz.Text = "设备设置"
@@ -722,12 +722,12 @@ get_img_lx:
             Button_upload_module.Text = "上传指定模块"
 
         Else
-            handiofo_temp1 = "DataBaseSize："
-            handiofo_temp2 = "SecureLevel："
-            handiofo_temp3 = "Address："
-            handiofo_temp4 = "ProductSN："
-            handiofo_temp5 = "SoftwareVersion："
-            handiofo_temp6 = "SensorName："
+            handle_info_size = "DataBaseSize："
+            handle_info_level = "SecureLevel："
+            handle_info_address = "Address："
+            handle_info_product = "ProductSN："
+            handle_info_version = "SoftwareVersion："
+            handle_info_sensor = "SensorName："
 
             GroupBox_handle_info.Text = "Hardware infomation"
             GroupBox_device_open.Text = "Open device"

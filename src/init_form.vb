@@ -14,12 +14,12 @@ Module init_form
     Public com_num As Integer
     Public finger_type As String
     Public DataBaseSize As Integer
-    Public handiofo_temp1 As String
-    Public handiofo_temp2 As String
-    Public handiofo_temp3 As String
-    Public handiofo_temp4 As String
-    Public handiofo_temp5 As String
-    Public handiofo_temp6 As String
+    Public handle_info_size As String
+    Public handle_info_level As String
+    Public handle_info_address As String
+    Public handle_info_product As String
+    Public handle_info_version As String
+    Public handle_info_sensor As String
     Public level As Integer
     Public SPackSize As String
     Public SBaud As Integer

@@ -6,7 +6,7 @@ Partial Class Demo
     Class thread_combox_my
         Private Delegate Sub combox_sz(ByVal Target As ComboBox, ByVal Text As String, ByVal En As Boolean)
 
-        Public Sub label_msg_send(ByVal combo As ComboBox, ByVal text As String, ByVal enabled As Boolean)
+        Public Sub combox_msg_send(ByVal combo As ComboBox, ByVal text As String, ByVal enabled As Boolean)
             combo.Invoke(New combox_sz(AddressOf Upcombox), combo, text, enabled)
         End Sub
         Private Sub Upcombox(ByVal Target As ComboBox, ByVal Text As String, ByVal En As Boolean)

@@ -11,7 +11,7 @@ Public Class Demo
     Dim thread_listview As New listview_sz(AddressOf listview_compare)
     Dim thread_listview_add As New listview_sz(AddressOf listview_add)
     Dim thread_listview_findmin As New listview_sz(AddressOf listview_findmin)
-    Dim thread_wt_button As New buttton_en(AddressOf Upstatusbutton)
+    Dim thread_wt_button As New button_en(AddressOf Upstatusbutton)
 
     ''' <summary>
     ''' Connection probe. It tries USB mode 0, then USB mode 2, then every serial port at several
@@ -467,11 +467,11 @@ open_ok:
         For i = 0 To Target.Items.Count - 1
 
             If Val(Target.Items(i).Text) = Val(Text) Then
-                Dim s11 As MsgBoxResult
+                Dim answer As MsgBoxResult
 
-                s11 = MsgBox(Text & "  该地址已经存有用户，是否覆盖!", MsgBoxStyle.OkCancel + MsgBoxStyle.Exclamation, Nothing)
+                answer = MsgBox(Text & "  该地址已经存有用户，是否覆盖!", MsgBoxStyle.OkCancel + MsgBoxStyle.Exclamation, Nothing)
 
-                If s11 = MsgBoxResult.Ok Then
+                If answer = MsgBoxResult.Ok Then
                 Else
                     button_status(True)
                     form_fingeradd_cover = False
@@ -521,11 +521,11 @@ open_ok:
     ''' Signatures must match Upstatusbutton, Uplabelstring and the listview handlers, which these
     ''' delegates are built from.
     ''' </summary>
-    Private Delegate Sub buttton_en(ByVal Target As Button, ByVal Text As Boolean)
+    Private Delegate Sub button_en(ByVal Target As Button, ByVal Enable As Boolean)
     Private Delegate Sub label_msg(ByVal Target As Label, ByVal Text As String)
     Private Delegate Sub listview_sz(ByVal Target As ListView, ByVal Text As String)
-    Private Sub Upstatusbutton(ByVal Target As Button, ByVal Text As Boolean)
-        Target.Enabled = Text
+    Private Sub Upstatusbutton(ByVal Target As Button, ByVal Enable As Boolean)
+        Target.Enabled = Enable
     End Sub
     ''' <summary>
     ''' Enables or disables every action button together, including Open device. Callers that
@@ -1166,7 +1166,7 @@ enroll_err:
         Dim ss As String
         Dim lngTime As Long = 0
         Dim NSize As Integer
-        Dim NMuchScore As Integer = 0
+        Dim NMatchScore As Integer = 0
 
         button_status(False)
         button_status_sz(Button_cancel_control, True)
@@ -1231,7 +1231,7 @@ compare_lx:
         End If
 
         lngTime = Date.Now.Millisecond
-        status = ZAZMatch(hHandle(0), -1, NMuchScore)
+        status = ZAZMatch(hHandle(0), -1, NMatchScore)
         lngTime = Date.Now.Millisecond - lngTime
 
         If (lngTime < 0) Then
@@ -1241,20 +1241,20 @@ compare_lx:
         If status = 0 Then
             ' A match needs status 0 and a score above 50. A successful call with score 50 or less
             ' is reported as a deny.
-            If NMuchScore > 50 Then
+            If NMatchScore > 50 Then
                 If language = 0 Then
-                    ss = "比对通过! FingerID=" & form_list_select & vbCrLf & "用时: " & lngTime & "毫秒" & vbCrLf & "得分:" & NMuchScore
+                    ss = "比对通过! FingerID=" & form_list_select & vbCrLf & "用时: " & lngTime & "毫秒" & vbCrLf & "得分:" & NMatchScore
                 Else
-                    ss = "Pass! FingerID=" & form_list_select & vbCrLf & "Time used:" & lngTime & "ms" & vbCrLf & "Score:" & NMuchScore
+                    ss = "Pass! FingerID=" & form_list_select & vbCrLf & "Time used:" & lngTime & "ms" & vbCrLf & "Score:" & NMatchScore
                 End If
                 Label_msg_sz(ss)
                 GoTo Match_OK
             End If
         End If
         If language = 0 Then
-            ss = "比对失败! FingerID=" & form_list_select & vbCrLf & "用时: " & lngTime & "毫秒" & vbCrLf & "得分:" & NMuchScore
+            ss = "比对失败! FingerID=" & form_list_select & vbCrLf & "用时: " & lngTime & "毫秒" & vbCrLf & "得分:" & NMatchScore
         Else
-            ss = "Deny! FingerID=" & form_list_select & vbCrLf & "Time used:" & lngTime & "ms" & vbCrLf & "Score:" & NMuchScore
+            ss = "Deny! FingerID=" & form_list_select & vbCrLf & "Time used:" & lngTime & "ms" & vbCrLf & "Score:" & NMatchScore
         End If
         Label_msg_sz(ss)
 Match_OK:
@@ -1287,8 +1287,8 @@ compare_err:
                 s1 = "Do you really want to delete the user?"
             End If
 
-            Dim s2 As MsgBoxResult = MsgBox(s1, MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, Nothing)
-            If s2 = MsgBoxResult.Ok Then
+            Dim answer As MsgBoxResult = MsgBox(s1, MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, Nothing)
+            If answer = MsgBoxResult.Ok Then
 
             Else
                 Exit Sub
@@ -1340,7 +1340,7 @@ compare_err:
         Dim lngTime As Long = 0
         Dim FingerID As Integer = 0
         Dim NSize As Integer
-        Dim MSize As Integer
+        Dim NMatchScore As Integer
 
 search_lx:
 
@@ -1405,8 +1405,8 @@ search_lx:
         Label_msg_sz(ss)
         Thread.Sleep(10)
         lngTime = Date.Now.Millisecond
-        ' Searches buffer 1 over slots from 0 for DataBaseSize entries. MSize receives the score.
-        status = ZAZHighSpeedSearch(hHandle(0), -1, 1, 0, DataBaseSize, FingerID, MSize)
+        ' Searches buffer 1 over slots from 0 for DataBaseSize entries.
+        status = ZAZHighSpeedSearch(hHandle(0), -1, 1, 0, DataBaseSize, FingerID, NMatchScore)
         lngTime = Date.Now.Millisecond - lngTime
 
         If (lngTime < 0) Then
@@ -1415,9 +1415,9 @@ search_lx:
 
         If status = 0 Then
             If language = 0 Then
-                ss = "找到相同手指！" & ChrW(&H221A) & "FingerID=" & FingerID & vbCrLf & "用时: " & lngTime & "毫秒" & vbCrLf & "得分:" & MSize
+                ss = "找到相同手指！" & ChrW(&H221A) & "FingerID=" & FingerID & vbCrLf & "用时: " & lngTime & "毫秒" & vbCrLf & "得分:" & NMatchScore
             Else
-                ss = "Find same finger！" & ChrW(&H221A) & "FingerID=" & FingerID & vbCrLf & "Time used:" & lngTime & "ms" & vbCrLf & "Score:" & MSize
+                ss = "Find same finger！" & ChrW(&H221A) & "FingerID=" & FingerID & vbCrLf & "Time used:" & lngTime & "ms" & vbCrLf & "Score:" & NMatchScore
             End If
             Label_msg_sz(ss)
             status = ZAZSetledsound(hHandle(0), -1, &H0, &HFE, &HFE, &H80, &H8)
@@ -1466,8 +1466,8 @@ search_err:
             End If
 
             ' Erases every stored template. Only the OK button continues.
-            Dim s2 As MsgBoxResult = MsgBox(s1, MsgBoxStyle.OkCancel + MsgBoxStyle.Exclamation, Nothing)
-            If s2 = MsgBoxResult.Ok Then
+            Dim answer As MsgBoxResult = MsgBox(s1, MsgBoxStyle.OkCancel + MsgBoxStyle.Exclamation, Nothing)
+            If answer = MsgBoxResult.Ok Then
 
             Else
                 Exit Sub
@@ -1887,27 +1887,27 @@ get_random_err:
     Private Sub ComboBox_degree_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox_degree.SelectedIndexChanged
         Dim status As Integer
         Dim s1 As String
-        Dim Datalength As Integer
+        Dim SSLevel As Integer
         button_status(False)
-        Datalength = Val(ComboBox_degree.Text)
+        SSLevel = Val(ComboBox_degree.Text)
 
         ' Same guard as the other settings: an unchanged level sends nothing.
-        If level = Datalength Then
+        If level = SSLevel Then
             button_status(True)
             Exit Sub
         Else
-            level = Datalength
+            level = SSLevel
         End If
-        status = ZAZSetSecurLevel(hHandle(0), -1, Datalength)
+        status = ZAZSetSecurLevel(hHandle(0), -1, SSLevel)
         If status <> 0 Then
             s1 = ZAZErr2Str(status)
             Label_msg_sz(s1)
             button_status(True)
         Else
             If language = 0 Then
-                Label_msg_info.Text = "设置安全等级成功!" & vbCrLf & "当前安全等级(" & Datalength & ")"
+                Label_msg_info.Text = "设置安全等级成功!" & vbCrLf & "当前安全等级(" & SSLevel & ")"
             Else
-                Label_msg_info.Text = "Set the security level of success!" & vbCrLf & "Current secure level(" & Datalength & ")"
+                Label_msg_info.Text = "Set the security level of success!" & vbCrLf & "Current secure level(" & SSLevel & ")"
             End If
             button_status(True)
         End If
@@ -1925,7 +1925,7 @@ get_random_err:
         status = ZAZTemplateNum(hHandle(0), -1, itemp)
 
         If status <> 0 Then
-            GoTo Read_Randata_err
+            GoTo Read_TemplateNum_err
         End If
         If language = 0 Then
             ss = "有效模板个数为：" & itemp
@@ -1936,7 +1936,7 @@ get_random_err:
         Label_msg_sz(ss)
         Exit Sub
 
-Read_Randata_err:
+Read_TemplateNum_err:
 
         If language = 0 Then
             ss = "读有效模板个数失败！"

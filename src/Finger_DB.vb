@@ -10,7 +10,7 @@ Public Class Finger_DB
     Dim pic_handle As IntPtr
 
     Private Delegate Sub label_text(ByVal Target As Label, ByVal Text As String)
-    Private Delegate Sub buttton_en(ByVal running As Boolean)
+    Private Delegate Sub button_en(ByVal running As Boolean)
 
     Private Sub Finger_DB_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
         If Not Visible Then
@@ -104,7 +104,7 @@ Public Class Finger_DB
             End If
             If err <> 0 Then
                 msg_send(ZAZErr2Str(err))
-                Me.Invoke(New buttton_en(AddressOf Uprunning), False)
+                Me.Invoke(New button_en(AddressOf Uprunning), False)
                 Exit Sub
             End If
         Next
@@ -114,6 +114,6 @@ Public Class Finger_DB
             ss = "Done: " & count & " images saved"
         End If
         msg_send(ss)
-        Me.Invoke(New buttton_en(AddressOf Uprunning), False)
+        Me.Invoke(New button_en(AddressOf Uprunning), False)
     End Sub
 End Class

@@ -1,7 +1,7 @@
 Imports System.IO.Ports
 Imports System.Threading
 Public Class Demo
-    Dim thread_main As New Thread(AddressOf my_main)
+    Dim thread_open As New Thread(AddressOf open_device)
     Dim thread1 As New Thread(AddressOf get_img)
     Dim thread2 As New Thread(AddressOf enroll_finger)
     Dim thread3 As New Thread(AddressOf compare_finger)
@@ -18,7 +18,7 @@ Public Class Demo
     ''' baud codes. The first handle that opens and passes ZAZVfyPwd wins. bcomusb_flag records the
     ''' path: 0 and 2 for the USB modes, 1 for serial, &amp;HFF for none.
     ''' </summary>
-    Public Sub my_main()
+    Public Sub open_device()
         Dim status As Integer = &HFF
         Dim sPwd() As Char
         Dim ss_device As String
@@ -158,7 +158,7 @@ open_ok:
             button_status(True)
             ' Abort on the current thread raises ThreadAbortException, so after a failure the
             ' lines below never run.
-            thread_main.Abort()
+            thread_open.Abort()
         End If
         Label_msg_sz(ss_device)
         showhandinformation()
@@ -167,7 +167,7 @@ open_ok:
         Thread.Sleep(10)
         ' Ends this thread. A later Start on the same Thread object throws, which is why every
         ' starter catches and builds a new Thread.
-        thread_main.Abort()
+        thread_open.Abort()
     End Sub
     ''' <summary>
     ''' End terminates the whole process however the form is closed.
@@ -187,7 +187,7 @@ open_ok:
         thread3.Abort()
         thread4.Abort()
         thread5.Abort()
-        thread_main.Abort()
+        thread_open.Abort()
         End
 
     End Sub
@@ -203,10 +203,10 @@ open_ok:
         ' Thread.Start throws on a thread that has already run. The catch replaces it with a fresh
         ' one so the probe can run again.
         Try
-            thread_main.Start()
+            thread_open.Start()
         Catch ex As Exception
-            thread_main = New Thread(AddressOf my_main)
-            thread_main.Start()
+            thread_open = New Thread(AddressOf open_device)
+            thread_open.Start()
         End Try
     End Sub
 
@@ -231,10 +231,10 @@ open_ok:
         finger_type = ComboBox_finger_type.Text
 
         Try
-            thread_main.Start()
+            thread_open.Start()
         Catch ex As Exception
-            thread_main = New Thread(AddressOf my_main)
-            thread_main.Start()
+            thread_open = New Thread(AddressOf open_device)
+            thread_open.Start()
         End Try
     End Sub
     Private Sub showhandinformation()
@@ -405,7 +405,7 @@ open_ok:
         If thread2.IsAlive Then thread2.Abort()
         thread3.Abort()
         If thread4.IsAlive Then thread4.Abort()
-        thread_main.Abort()
+        thread_open.Abort()
         ' button_status reads and then clears imghaveflag, so this value affects only the call
         ' just below.
         imghaveflag = True
@@ -425,7 +425,7 @@ open_ok:
         If thread2.IsAlive Then thread2.Abort()
         thread3.Abort()
         If thread4.IsAlive Then thread4.Abort()
-        thread_main.Abort()
+        thread_open.Abort()
         imghaveflag = False
         button_status(True)
         button_status_sz(Button_open_device, True)
@@ -1546,7 +1546,7 @@ get_random_err:
         padtext.ShowDialog()
     End Sub
 
-    Private Sub Button_module_read_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_module_down.Click
+    Private Sub Button_module_down_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_module_down.Click
         Dim status As Integer = 2
         Dim strDatPath As String
         Dim ss As String

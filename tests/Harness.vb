@@ -24,7 +24,7 @@ Module Harness
             ui.IsBackground = True
             ui.Start()
             ready.WaitOne()
-            WaitWorker("thread_main")
+            WaitWorker("thread_open")
         Else
             ' Whatever an earlier test left running or open ends as a user would end it.
             Ui(Sub()
@@ -47,7 +47,7 @@ Module Harness
         Environment.SetEnvironmentVariable("ZAZ_LINK", link)
         Ui(Sub() form.ComboBox_language.SelectedIndex = language)
         Click("Button_open_device_Click")
-        WaitWorker("thread_main")
+        WaitWorker("thread_open")
         Return form
     End Function
 
